@@ -1,0 +1,194 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' Holds one row of the Grafico3 table, a date text and a count, and loads, inserts and deletes
+''' that table. Every command opens its own connection to Comun.ArchivoPath &amp; Comun.Archivo.
+''' </summary>
+Public Class AD_Grafico3
+
+    Private dbConexion As OleDbConnection
+    Private dbAdaptador As OleDbDataAdapter
+    Private dbDataSet As DataSet
+
+    Private AD_Fecha As String
+    Private AD_Cantidad As String
+
+    Public Sub New()
+
+    End Sub
+
+    ''' <summary>
+    ''' Loads every Grafico3 row into memory and returns how many there are. IrA reads from this
+    ''' copy, so later inserts are not seen until this runs again.
+    ''' </summary>
+    Public Function Inicializar() As Integer
+        Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
+        Dim st_ConsultaSQL As String
+
+        Try
+
+            'Creo objeto conexión 
+            dbConexion = New OleDbConnection
+
+            'Creo cadena conexión 
+            dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & _
+                                           ";Persist Security Info=False "
+
+            st_ConsultaSQL = "SELECT * FROM Grafico3  "
+
+            'Creo adaptador 
+            dbAdaptador = New OleDbDataAdapter(st_ConsultaSQL, dbConexion)
+
+            dbDataSet = New DataSet
+
+            ' Fill opens and closes the closed connection itself. A missing table makes it throw,
+            ' and the Catch then creates the table. The later Update writes nothing, because no
+            ' row has changed since Fill.
+            dbAdaptador.Fill(dbDataSet)
+
+            'Abre conexión con la base
+            dbConexion.Open()
+            'Actualiza la tabla física con los datos del dataAdapter
+            dbAdaptador.Update(dbDataSet)
+            'Cierra la conexión
+            dbConexion.Close()
+        Catch
+            ' Creates the table and reloads it, so the count returned on first use is 0. An error
+            ' inside CrearGrafico3 is not caught here.
+            CrearGrafico3()
+        End Try
+
+        'Devuelve la cantidad de registros existentes en el Grafico3
+        Return dbDataSet.Tables(0).Rows.Count
+
+    End Function
+
+    Public Sub IrA(ByVal Dir As Integer)
+
+        ' Any error is swallowed, such as Dir outside 0 to Inicializar() - 1 or no earlier
+        ' Inicializar. The fields keep their previous values, or only Fecha changes if the second
+        ' read fails.
+        On Error GoTo L0
+
+        'Toma los campos del registro actual y los carga 
+        'en las variables de la clase 
+        AD_Fecha = dbDataSet.Tables(0).Rows(Dir).Item(0).ToString
+        AD_Cantidad = dbDataSet.Tables(0).Rows(Dir).Item(1).ToString
+
+L0:
+        If Err.Description <> "" Then
+            ' Resume clears Err, so the check at L0 passes on the next pass and the sub returns.
+            Resume L0
+        End If
+
+    End Sub
+
+    Public Sub AgregarListado()
+        Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
+        Dim st_ConsultaSQL As String
+        Dim cmdInsert As OleDbCommand
+        Dim DbCommand As New OleDbCommand
+        Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
+        st_ConsultaSQL = "INSERT INTO Grafico3 (Fecha, Cantidad) VALUES (?, ?)"
+        cmdInsert = New OleDbCommand(st_ConsultaSQL, DbConnection)
+        DbConnection.Open()
+        DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
+        ' OleDb binds ? placeholders by position, not by name, so the values must be added in the
+        ' column order of the INSERT. A Nothing value is stored as "".
+        DbCommand.Parameters.AddWithValue("@Fecha", If(AD_Fecha, ""))
+        ' Cantidad is sent as text into an int column, so it must hold text Jet can convert to an
+        ' integer.
+        DbCommand.Parameters.AddWithValue("@Cantidad", If(AD_Cantidad, ""))
+        DbCommand.ExecuteNonQuery()
+        DbConnection.Close()
+    End Sub
+
+    Public Sub BorrarGrafico()
+        Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
+        Dim st_ConsultaSQL As String
+        Dim cmdInsert As OleDbCommand
+        Dim DbCommand As New OleDbCommand
+        Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
+
+        Try
+            st_ConsultaSQL = "DELETE FROM Grafico3"
+            cmdInsert = New OleDbCommand(st_ConsultaSQL, DbConnection)
+            DbConnection.Open()
+            DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
+            DbCommand.ExecuteNonQuery()
+            DbConnection.Close()
+        Catch
+            ' A failed delete is treated as a missing table. Creating it leaves an empty table,
+            ' which is the same result a delete would give.
+            CrearGrafico3()
+
+        End Try
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Reuses dbConexion, which only Inicializar creates, so Inicializar must have run before
+    ''' BorrarGrafico reaches this.
+    ''' </summary>
+    Private Sub CrearGrafico3()
+
+        Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
+        Dim st_ConsultaSQL As String
+        Dim cmdCrear As OleDbCommand
+        Dim DbCommand As New OleDbCommand
+        Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
+
+        'Crea una tabla en la base con los campos pedidos 
+        st_ConsultaSQL = "CREATE TABLE Grafico3 (Fecha char(10),  Cantidad int) "
+        cmdCrear = New OleDbCommand(st_ConsultaSQL, DbConnection)
+        DbConnection.Open()
+        DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
+        DbCommand.ExecuteNonQuery()
+        DbConnection.Close()
+
+        'Carga los registros que se necesiten 
+        'creo objeto conexión 
+
+        dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & _
+                                       ";Persist Security Info=False "
+
+        st_ConsultaSQL = "SELECT * FROM Grafico3  "
+
+        'Creo adaptador 
+        dbAdaptador = New OleDbDataAdapter(st_ConsultaSQL, dbConexion)
+
+        dbDataSet = New DataSet
+
+        dbAdaptador.Fill(dbDataSet)
+
+        'Abre conexión con la base
+        dbConexion.Open()
+        'Actualiza la tabla física con los datos del dataAdapter
+        dbAdaptador.Update(dbDataSet)
+        'Cierra la conexión
+        dbConexion.Close()
+
+    End Sub
+
+    'Propiedaes de la clase (datos almacenados en cada registro de la tabla) 
+
+    Public Property Fecha() As String
+        Get
+            Fecha = AD_Fecha
+        End Get
+        Set(ByVal Value As String)
+            AD_Fecha = Value
+        End Set
+    End Property
+
+    Public Property Cantidad() As String
+        Get
+            Cantidad = AD_Cantidad
+        End Get
+        Set(ByVal Value As String)
+            AD_Cantidad = Value
+        End Set
+    End Property
+
+End Class
