@@ -689,9 +689,8 @@ Public Class ImpInforme
                 End If
 
                 Call PiePagina(sender, e)
-                ' Exit Select falls through to the reset at the end of the method, so the document
-                ' ends on this page with HasMorePages False and Pag back at 0.
-                Exit Select
+                e.HasMorePages = True
+                Return
             Case 8
                 Call Encabezado(sender, e)
 
@@ -750,7 +749,7 @@ Public Class ImpInforme
 
     End Sub
     Private Sub Encabezado(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Ii = Application.StartupPath + "\Escudo.jpg"
+        Ii = Application.StartupPath + IO.Path.DirectorySeparatorChar + "Escudo.jpg"
         ' Escudo.jpg must be in the application's startup folder. Image.FromFile throws
         ' FileNotFoundException if it is missing, and the exception leaves PrintPage. The image is
         ' loaded again for every page.
