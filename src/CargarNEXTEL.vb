@@ -100,7 +100,7 @@ Public Class CargarNEXTEL
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
                     If Mid(Nuevo, 1, 2) = "54" Then Nuevo = Mid(Nuevo, 3, Len(Nuevo) - 2)
-                    If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 1)
+                    If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
 
                     ' When the first number is the target line the row is outgoing and column 2 is
                     ' the other party; otherwise column 2 is the line and the row is incoming.
@@ -123,7 +123,7 @@ Public Class CargarNEXTEL
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
                         If Mid(Nuevo, 1, 2) = "54" Then Nuevo = Mid(Nuevo, 3, Len(Nuevo) - 2)
-                        If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 1)
+                        If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         objListadosAD.Linea = Nuevo
                         objListadosAD.EntSal = "Entrante"
                     End If
@@ -169,7 +169,7 @@ Public Class CargarNEXTEL
                 If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                 If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
                 If Mid(Nuevo, 1, 2) = "54" Then Nuevo = Mid(Nuevo, 3, Len(Nuevo) - 2)
-                If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 1)
+                If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
 
                 ' Same rule for SMS, with columns 2 and 4 as the two numbers.
                 If Nuevo = Buscar Then
@@ -180,7 +180,7 @@ Public Class CargarNEXTEL
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
                     If Mid(Nuevo, 1, 2) = "54" Then Nuevo = Mid(Nuevo, 3, Len(Nuevo) - 2)
-                    If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 1)
+                    If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     objListadosAD.Otro = Nuevo
                     objListadosAD.EntSal = "Saliente"
                 Else
@@ -191,7 +191,7 @@ Public Class CargarNEXTEL
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
                     If Mid(Nuevo, 1, 2) = "54" Then Nuevo = Mid(Nuevo, 3, Len(Nuevo) - 2)
-                    If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 1)
+                    If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     objListadosAD.Linea = Nuevo
                     objListadosAD.EntSal = "Entrante"
                 End If
