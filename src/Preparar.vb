@@ -453,7 +453,7 @@ Public Class Preparar
                 DiaAMostrar = CDate(objInformesAD.FechaIni)
                 DiaAMostrar = DateAdd(DateInterval.Day, -1, DateTime.Parse(CDate(DiaAMostrar)).Date)
 
-                For CDias = 0 To LocalizoNumero
+                For CDias = 0 To LocalizoNumero - 1
                     objListadosAD.IrA(CDias)
 
                     ' Equality holds only when Fecha parses to midnight, that is, when it has no
