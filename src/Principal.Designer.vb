@@ -36,6 +36,7 @@ Partial Class Principal
         Me.MenuInforme = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuPreparar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuImpInforme = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuDependencia = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuAcerca = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuPrincipal.SuspendLayout()
         Me.SuspendLayout()
@@ -43,7 +44,7 @@ Partial Class Principal
         'MenuPrincipal
         '
         Me.MenuPrincipal.Font = New System.Drawing.Font("Times New Roman", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuArchivo, Me.MenuCarga, Me.MenuInforme, Me.MenuAcerca})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuArchivo, Me.MenuCarga, Me.MenuInforme, Me.MenuDependencia, Me.MenuAcerca})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(530, 27)
@@ -117,6 +118,11 @@ Partial Class Principal
         Me.MenuImpInforme.Name = "MenuImpInforme"
         Me.MenuImpInforme.Text = "&Imprimir"
         '
+        'MenuDependencia
+        '
+        Me.MenuDependencia.Name = "MenuDependencia"
+        Me.MenuDependencia.Text = "&Dependencia"
+        '
         'MenuAcerca
         '
         Me.MenuAcerca.Name = "MenuAcerca"
@@ -154,5 +160,6 @@ Partial Class Principal
     Friend WithEvents MenuInforme As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuPreparar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuImpInforme As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuDependencia As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuAcerca As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -71,6 +71,29 @@ Public Class Principal
         Mostrar(ImpInforme)
     End Sub
 
+    ''' <summary>
+    ''' Stores the office that the report header prints, with the locality of its area code; a new
+    ''' record when there is none yet. An empty answer stores nothing.
+    ''' </summary>
+    Private Sub MenuDependencia_Click(sender As Object, e As EventArgs) Handles MenuDependencia.Click
+        Dim objCodigosAD As New AD_Codigos
+        Dim Nombre As String = InputBox("Nombre de la dependencia", "Dependencia", d_Dependencia)
+        If Nombre = "" Then Exit Sub
+        Dim Codigo As String = InputBox("Código de área", "Dependencia", objDependenciaAD.Codigo)
+        If Codigo = "" Then Exit Sub
+
+        objCodigosAD.BuscarCodigo(Codigo)
+        objDependenciaAD.Nombre = Nombre
+        objDependenciaAD.Codigo = Codigo
+        objDependenciaAD.Localidad = objCodigosAD.Localidad
+        If d_Dependencia = "" Then
+            objDependenciaAD.NuevaDep()
+        Else
+            objDependenciaAD.ModificarDep()
+        End If
+        d_Dependencia = objDependenciaAD.Inicializar()
+    End Sub
+
     Private Sub MenuAcerca_Click(sender As Object, e As EventArgs) Handles MenuAcerca.Click
         Mostrar(Acerca)
     End Sub
