@@ -119,6 +119,13 @@ Public Class Dialogos
                 Case "Form"
                     Ventana.Controls.OfType(Of TextBox)().First().Text = Respuestas.Dequeue()
                     Ventana.AcceptButton.PerformClick()
+                Case Else
+                    ' Another screen shown as a dialog: its title and texts are read, and Esc's button
+                    ' closes it.
+                    If Ventana.Modal AndAlso Ventana.CancelButton IsNot Nothing Then
+                        Mensajes.Add(String.Join(vbLf, {Ventana.Text}.Concat(Ventana.Controls.Cast(Of Control)().Reverse().Select(Function(C) C.Text))))
+                        CType(Ventana.CancelButton, Button).PerformClick()
+                    End If
             End Select
         Next
     End Sub

@@ -19,4 +19,36 @@ Public Class PrincipalTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Acerca_muestra_los_datos_del_programa_y_se_cierra()
+        Using Respuesta As New Dialogos, Ventana As New Principal
+            Ventana.Show()
+            Ventana.MenuAcerca.PerformClick()
+            Assert.Equal({"Acerca de Sistema de Cruzamientos" & vbLf & vbLf & "Sistema de Cruzamientos" & vbLf & "Versión 1.0.0.0" & vbLf &
+                          "Copyright © 2016" & vbLf & "Delitos Federales y Complejos" & vbLf & "&Salir" & vbLf &
+                          "Análisis de llamadas entrantes y salientes y SMS de las líneas intervenidas en una causa."}, Respuesta.Mensajes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Dependencia_guarda_la_oficina_con_la_localidad_de_su_codigo()
+        Using Ventana As New Principal
+            Ventana.Show()
+            Using Respuesta As New Dialogos("DELEGACION CORDOBA", "351")
+                Ventana.MenuDependencia.PerformClick()
+            End Using
+            Assert.Equal({"351|DELEGACION CORDOBA|Córdoba"}, Filas("SELECT * FROM Delegacion", "Dependencia.cb"))
+            Assert.Equal("DELEGACION CORDOBA", d_Dependencia)
+            Using Respuesta As New Dialogos("DELEGACION ROSARIO", "999")
+                Ventana.MenuDependencia.PerformClick()
+            End Using
+            Assert.Equal({"999|DELEGACION ROSARIO|"}, Filas("SELECT * FROM Delegacion", "Dependencia.cb"))
+            Using Respuesta As New Dialogos("")
+                Ventana.MenuDependencia.PerformClick()
+            End Using
+            Assert.Equal({"999|DELEGACION ROSARIO|"}, Filas("SELECT * FROM Delegacion", "Dependencia.cb"))
+            Assert.Equal("DELEGACION ROSARIO", objDependenciaAD.Nombre)
+        End Using
+    End Sub
+
 End Class
