@@ -101,7 +101,8 @@ Public Class Dialogos
     End Function
 
     Private Sub Reloj_Tick(sender As Object, e As EventArgs) Handles Reloj.Tick
-        For Each Ventana As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+        ' The dialog opened last is answered first.
+        For Each Ventana As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
             If Not Ventana.Visible Then Continue For
             Select Case Ventana.GetType().Name
                 Case "MessageBoxForm"
@@ -122,11 +123,12 @@ Public Class Dialogos
                 Case Else
                     ' Another screen shown as a dialog: its title and texts are read, and Esc's button
                     ' closes it.
-                    If Ventana.Modal AndAlso Ventana.CancelButton IsNot Nothing Then
-                        Mensajes.Add(String.Join(vbLf, {Ventana.Text}.Concat(Ventana.Controls.Cast(Of Control)().Reverse().Select(Function(C) C.Text))))
-                        CType(Ventana.CancelButton, Button).PerformClick()
-                    End If
+                    If Not Ventana.Modal OrElse Ventana.CancelButton Is Nothing Then Continue For
+                    Mensajes.Add(String.Join(vbLf, {Ventana.Text}.Concat(Ventana.Controls.Cast(Of Control)().Reverse().Select(Function(C) C.Text))))
+                    CType(Ventana.CancelButton, Button).PerformClick()
             End Select
+            ' One dialog a tick: the screen that showed it goes on before the next is answered.
+            Return
         Next
     End Sub
 

@@ -51,4 +51,24 @@ Public Class PrincipalTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Abrir_una_causa_desde_el_menu_habilita_sus_entradas_y_cancelar_las_deshabilita()
+        CrearCaso()
+        Dim Elegida As String = IO.Path.Combine(Carpeta, Archivo)
+        Using Ventana As New Principal
+            Using Vencimiento As New Dialogos
+                Ventana.Show()
+            End Using
+            ArchivoPath = Carpeta & IO.Path.DirectorySeparatorChar
+            Using Respuesta As New Dialogos(Elegida)
+                Ventana.MenuAbrirBD.PerformClick()
+            End Using
+            Assert.Equal({True, True, False}, {Ventana.MenuCarga.Enabled, Ventana.MenuPreparar.Enabled, Ventana.MenuImpInforme.Enabled})
+            Using Respuesta As New Dialogos("")
+                Ventana.MenuAbrirBD.PerformClick()
+            End Using
+            Assert.Equal({False, False, False}, {Ventana.MenuCarga.Enabled, Ventana.MenuPreparar.Enabled, Ventana.MenuImpInforme.Enabled})
+        End Using
+    End Sub
+
 End Class
