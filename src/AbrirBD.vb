@@ -73,11 +73,11 @@ Public Class AbrirBD
 
 
         Sistema_de_Cruzamientos.Archivo = Archivo
-        'Nos traemos la ruta
-        Sistema_de_Cruzamientos.ArchivoPath = AbrirArchivo.FileName
-        ' Keeps the folder with its trailing separator, so "C:\Datos\x.accdb" gives "C:\Datos\".
-        ArchivoPath = ArchivoPath.Substring(0, InStrRev(AbrirArchivo.FileName, IO.Path.DirectorySeparatorChar))
         If Not Archivo = "" Then
+            'Nos traemos la ruta
+            Sistema_de_Cruzamientos.ArchivoPath = AbrirArchivo.FileName
+            ' Keeps the folder with its trailing separator, so "C:\Datos\x.accdb" gives "C:\Datos\".
+            ArchivoPath = ArchivoPath.Substring(0, InStrRev(AbrirArchivo.FileName, IO.Path.DirectorySeparatorChar))
             A = Split(Archivo, "_")
             d_Causa = A(0)
             d_Año = A(1)

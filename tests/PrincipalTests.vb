@@ -68,6 +68,7 @@ Public Class PrincipalTests
                 Ventana.MenuAbrirBD.PerformClick()
             End Using
             Assert.Equal({False, False, False}, {Ventana.MenuCarga.Enabled, Ventana.MenuPreparar.Enabled, Ventana.MenuImpInforme.Enabled})
+            Assert.Equal(Carpeta & IO.Path.DirectorySeparatorChar, ArchivoPath)
         End Using
     End Sub
 
