@@ -57,10 +57,11 @@ Namespace Global.Microsoft.Office.Interop.Excel
         End Sub
 
         ''' <summary>
-        ''' A sheet the workbook lacks raises an exception, as in Excel.
+        ''' A sheet is found by name whatever its case; one the workbook lacks raises an
+        ''' exception, as in Excel.
         ''' </summary>
         Friend Function Worksheets(ByVal Index As Object) As Worksheet
-            If TypeOf Index Is String Then Return Hojas.First(Function(Hoja) Hoja.Name = Index)
+            If TypeOf Index Is String Then Return Hojas.First(Function(Hoja) String.Equals(Hoja.Name, Index, StringComparison.OrdinalIgnoreCase))
             Return Hojas(Index - 1)
         End Function
 

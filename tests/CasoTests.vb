@@ -132,7 +132,7 @@ Public Class CasoTests
         Assert.Equal({"CLARO|01/03/2016|09:05:00|04/03/2016|12:00:00|4|2|2|1|3|3"}, Filas("SELECT * FROM Informe"))
         Assert.Equal({"3511111111|2", "3512222222|1", "3513333333|1"}, Filas("SELECT * FROM Lineas"))
         Assert.Equal({"3511111111|2", "3512000001|0", "3512000002|0"}, Filas("SELECT * FROM Interes ORDER BY Numero"))
-        Assert.Equal({"1/3/2016|2", "2/3/2016|0", "3/3/2016|1", "4/3/2016|1"}, Filas("SELECT * FROM Grafico1"))
+        Assert.Equal({"01/03/2016|2", "02/03/2016|0", "03/03/2016|1", "04/03/2016|1"}, Filas("SELECT * FROM Grafico1"))
         Assert.Equal({"0|0", "1|0", "2|2", "3|0", "4|1", "5|1", "6|0"}, Filas("SELECT * FROM Grafico2"))
         Assert.Equal({"1|2", "3|1", "4|1"}, Filas("SELECT * FROM Grafico3 WHERE Cantidad > 0"))
         Assert.Equal(31, Filas("SELECT * FROM Grafico3").Count)
