@@ -67,6 +67,7 @@ Public Class CrearBD
                     d_Año = Año.Text
                     d_Causa = Causa.Text
                     d_Linea = Linea.Text
+                    d_Fecha = Fecha.Text
                     VC = False
                     Me.Close()
                 End If

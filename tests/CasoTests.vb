@@ -16,7 +16,7 @@ Public Class CasoTests
         Assert.Equal({"Celdas", "Grafico1", "Grafico2", "Grafico3", "Grafico4", "Informe", "Interes", "Lineas", "Listados"},
                      Filas("SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name"))
         Assert.Equal({"Delegacion"}, Filas("SELECT name FROM sqlite_master WHERE type = 'table'", "Dependencia.cb"))
-        Assert.Equal({"12", "2016", "4"}, {d_Causa, d_Año, d_Linea})
+        Assert.Equal({"12", "2016", "4", "05/03/2016"}, {d_Causa, d_Año, d_Linea, d_Fecha})
     End Sub
 
     <Fact>
