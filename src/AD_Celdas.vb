@@ -135,9 +135,11 @@ L0:
         dbStandard.Parameters.AddWithValue("?", varFecha)
         dbStandard.Parameters.AddWithValue("?", If(AD_Hora, ""))
         dbStandard.Parameters.AddWithValue("?", If(AD_Linea, ""))
-        dbStandard.ExecuteNonQuery()
-
-        dbConexion.Close()
+        Try
+            dbStandard.ExecuteNonQuery()
+        Finally
+            dbConexion.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -186,6 +188,7 @@ L0:
 
             dbConexion.Close()
         Catch
+            dbConexion.Close()
             CrearCeldas()
         End Try
     End Sub
@@ -207,12 +210,15 @@ L0:
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         dbStandard.Parameters.AddWithValue("?", If(AD_Celda, ""))
-        dbStandard.Parameters.AddWithValue("?", If(AD_Fecha, ""))
+        ' Fecha is stored as yyyyMMdd, as AgregarCelda stores it.
+        dbStandard.Parameters.AddWithValue("?", Mid(AD_Fecha, 7, 4) & Mid(AD_Fecha, 4, 2) & Mid(AD_Fecha, 1, 2))
         dbStandard.Parameters.AddWithValue("?", If(AD_Hora, ""))
         dbStandard.Parameters.AddWithValue("?", If(AD_Celda, ""))
-        dbStandard.ExecuteNonQuery()
-
-        dbConexion.Close()
+        Try
+            dbStandard.ExecuteNonQuery()
+        Finally
+            dbConexion.Close()
+        End Try
     End Sub
 
     Private Sub CrearCeldas()
@@ -232,10 +238,13 @@ L0:
         dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
-        dbStandard.ExecuteNonQuery()
+        Try
+            dbStandard.ExecuteNonQuery()
+        Finally
+            dbConexion.Close()
+        End Try
 
-        dbConexion.Close()
-
+        Me.dbConexion = New OleDbConnection
         Me.dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & rutaArchivo & ";Persist Security Info=False "
         ' This refill orders by Linea first, unlike the one in Inicializar.
         varSQL = "SELECT * FROM Celdas ORDER BY Linea, Fecha, Hora"

@@ -71,7 +71,7 @@ Public Class AD_Codigos
     Public Function BuscarLocalidad(ByVal Localidad As String) As Object
         Dim varSQL As String
 
-        varSQL = "SELECT * FROM Codigod WHERE Localidad LIKE ? ORDER BY Localidad"
+        varSQL = "SELECT * FROM Codigos WHERE Localidad LIKE ? ORDER BY Localidad"
 
         dbConexion = New OleDbConnection
         dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=telefonos.accdb;Persist Security Info=False "

@@ -91,8 +91,11 @@ Public Class AD_Delegacion
         dbStandard.Parameters.AddWithValue("?", If(AD_Codigo, ""))
         dbStandard.Parameters.AddWithValue("?", If(AD_Nombre, ""))
         dbStandard.Parameters.AddWithValue("?", If(AD_Localidad, ""))
-        dbStandard.ExecuteNonQuery()
-        dbConexion.Close()
+        Try
+            dbStandard.ExecuteNonQuery()
+        Finally
+            dbConexion.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -114,9 +117,11 @@ Public Class AD_Delegacion
         dbStandard.Parameters.AddWithValue("?", If(AD_Codigo, ""))
         dbStandard.Parameters.AddWithValue("?", If(AD_Nombre, ""))
         dbStandard.Parameters.AddWithValue("?", If(AD_Localidad, ""))
-        dbStandard.ExecuteNonQuery()
-
-        dbConexion.Close()
+        Try
+            dbStandard.ExecuteNonQuery()
+        Finally
+            dbConexion.Close()
+        End Try
     End Sub
 
     Private Sub CrearDep()
@@ -135,9 +140,11 @@ Public Class AD_Delegacion
         dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
-        dbStandard.ExecuteNonQuery()
-
-        dbConexion.Close()
+        Try
+            dbStandard.ExecuteNonQuery()
+        Finally
+            dbConexion.Close()
+        End Try
 
         ' CrearDep is only called from the Catch in Inicializar, after Me.dbConexion has been
         ' created there.

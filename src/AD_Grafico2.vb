@@ -99,8 +99,11 @@ L0:
         ' Cantidad is sent as text into an int column, so it must hold text Jet can convert to an
         ' integer.
         DbCommand.Parameters.AddWithValue("@Cantidad", If(AD_Cantidad, ""))
-        DbCommand.ExecuteNonQuery()
-        DbConnection.Close()
+        Try
+            DbCommand.ExecuteNonQuery()
+        Finally
+            DbConnection.Close()
+        End Try
     End Sub
 
     Public Sub BorrarGrafico()
@@ -118,6 +121,7 @@ L0:
             DbCommand.ExecuteNonQuery()
             DbConnection.Close()
         Catch
+            DbConnection.Close()
             ' A failed delete is treated as a missing table. Creating it leaves an empty table,
             ' which is the same result a delete would give.
             CrearGrafico2()
@@ -126,8 +130,7 @@ L0:
 
     End Sub
     ''' <summary>
-    ''' Reuses dbConexion, which only Inicializar creates, so Inicializar must have run before
-    ''' BorrarGrafico reaches this.
+    ''' Creates its own dbConexion, so BorrarGrafico can reach this before Inicializar has run.
     ''' </summary>
     Private Sub CrearGrafico2()
 
@@ -142,12 +145,15 @@ L0:
         cmdCrear = New OleDbCommand(st_ConsultaSQL, DbConnection)
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
-        DbCommand.ExecuteNonQuery()
-        DbConnection.Close()
+        Try
+            DbCommand.ExecuteNonQuery()
+        Finally
+            DbConnection.Close()
+        End Try
 
         'Carga los registros que se necesiten 
         'creo objeto conexión 
-
+        dbConexion = New OleDbConnection
         dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & _
                                        ";Persist Security Info=False "
 

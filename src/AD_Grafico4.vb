@@ -101,8 +101,11 @@ L0:
         ' integer.
         DbCommand.Parameters.AddWithValue("@Cantidad", If(AD_Cantidad, ""))
         DbCommand.Parameters.AddWithValue("@Linea", If(AD_Linea, ""))
-        DbCommand.ExecuteNonQuery()
-        DbConnection.Close()
+        Try
+            DbCommand.ExecuteNonQuery()
+        Finally
+            DbConnection.Close()
+        End Try
     End Sub
 
     Public Sub BorrarGrafico()
@@ -120,6 +123,7 @@ L0:
             DbCommand.ExecuteNonQuery()
             DbConnection.Close()
         Catch
+            DbConnection.Close()
             ' A failed delete is treated as a missing table. Creating it leaves an empty table,
             ' which is the same result a delete would give.
             CrearGrafico4()
@@ -130,8 +134,7 @@ L0:
 
 
     ''' <summary>
-    ''' Reuses dbConexion, which only Inicializar creates, so Inicializar must have run before
-    ''' BorrarGrafico reaches this. Linea is the third column, and IrA reads it as Item(2).
+    ''' Creates its own dbConexion, so BorrarGrafico can reach this before Inicializar has run. Linea is the third column, and IrA reads it as Item(2).
     ''' </summary>
     Private Sub CrearGrafico4()
 
@@ -146,12 +149,15 @@ L0:
         cmdCrear = New OleDbCommand(st_ConsultaSQL, DbConnection)
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
-        DbCommand.ExecuteNonQuery()
-        DbConnection.Close()
+        Try
+            DbCommand.ExecuteNonQuery()
+        Finally
+            DbConnection.Close()
+        End Try
 
         'Carga los registros que se necesiten 
         'creo objeto conexión 
-
+        dbConexion = New OleDbConnection
         dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & _
                                        ";Persist Security Info=False "
 

@@ -120,8 +120,11 @@ Public Class AD_Informes
         DbCommand.Parameters.AddWithValue("@SMS", If(AD_SMS, ""))
         DbCommand.Parameters.AddWithValue("@Voz", If(AD_Voz, ""))
         DbCommand.Parameters.AddWithValue("@TotalLin", If(AD_TotalLin, ""))
-        DbCommand.ExecuteNonQuery()
-        DbConnection.Close()
+        Try
+            DbCommand.ExecuteNonQuery()
+        Finally
+            DbConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -143,6 +146,7 @@ Public Class AD_Informes
             DbCommand.ExecuteNonQuery()
             DbConnection.Close()
         Catch
+            DbConnection.Close()
 
         End Try
 
@@ -168,8 +172,11 @@ Public Class AD_Informes
 
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
-        DbCommand.ExecuteNonQuery()
-        DbConnection.Close()
+        Try
+            DbCommand.ExecuteNonQuery()
+        Finally
+            DbConnection.Close()
+        End Try
 
         'Carga los registros que se necesiten 
         dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & _

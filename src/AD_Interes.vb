@@ -105,9 +105,11 @@ Public Class AD_Interes
         ' column.
         comAdd.Parameters.AddWithValue("@Numero", If(AD_Numero, ""))
         comAdd.Parameters.AddWithValue("@Llamadas", If(AD_Llamadas, ""))
-        comAdd.ExecuteNonQuery()
-
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
 
     End Sub
 
@@ -136,8 +138,11 @@ Public Class AD_Interes
         comAdd.Parameters.AddWithValue("@Numero", If(AD_Numero, ""))
         comAdd.Parameters.AddWithValue("@Llamadas", If(AD_Llamadas, ""))
         comAdd.Parameters.AddWithValue("@NumeroBuscado", If(AD_Numero, ""))
-        comAdd.ExecuteNonQuery()
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
 
     End Sub
 
@@ -216,6 +221,7 @@ Public Class AD_Interes
             comAdd.ExecuteNonQuery()
             curConn.Close()
         Catch
+            curConn.Close()
             Res = Res
         End Try
         ArchivoSel = ArchivoPath & Archivo

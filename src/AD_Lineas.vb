@@ -102,8 +102,11 @@ Public Class AD_Lineas
         comAdd = New OleDbCommand(Comando, curConn)
         comAdd.Parameters.AddWithValue("@Numero", If(AD_Numero, ""))
         comAdd.Parameters.AddWithValue("@Llamadas", If(AD_Llamadas, ""))
-        comAdd.ExecuteNonQuery()
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
     End Sub
 
     Public Sub ModificaLineas()
@@ -132,8 +135,11 @@ Public Class AD_Lineas
         comAdd.Parameters.AddWithValue("@Numero", If(AD_Numero, ""))
         comAdd.Parameters.AddWithValue("@Llamadas", If(AD_Llamadas, ""))
         comAdd.Parameters.AddWithValue("@NumeroBuscado", If(AD_Numero, ""))
-        comAdd.ExecuteNonQuery()
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -161,13 +167,14 @@ Public Class AD_Lineas
             comAdd.ExecuteNonQuery()
             curConn.Close()
         Catch
+            curConn.Close()
             CrearLineas()
         End Try
 
     End Sub
 
     ''' <summary>
-    ''' Unlike CrearInteres, this has no Try, so a CREATE TABLE failure reaches the caller.
+    ''' Unlike CrearInteres, this has no Catch, so a CREATE TABLE failure reaches the caller.
     ''' </summary>
     Private Sub CrearLineas()
 
@@ -185,11 +192,14 @@ Public Class AD_Lineas
         curConn.Open()
 
         comAdd = New OleDbCommand(Comando, curConn)
-        comAdd.ExecuteNonQuery()
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
 
-        ' This reuses dbConexion rather than creating it. The caller must have assigned it first,
-        ' as Inicializa does before its Try can fail.
+        ' Created here too, since BorrarLineas can get here before Inicializa has run.
+        dbConexion = New OleDbConnection
         dbConexion.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;" & _
                                       "Data Source=" & ArchivoSel & ";" & _
                                       "Persist Security Info=False "

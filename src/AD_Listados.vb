@@ -286,13 +286,16 @@ Final:
         comAdd.Parameters.AddWithValue("@Empresa", If(AD_Empresa, ""))
         comAdd.Parameters.AddWithValue("@Causa", If(AD_Causa, ""))
         comAdd.Parameters.AddWithValue("@Anio", If(AD_Año, ""))
-        comAdd.ExecuteNonQuery()
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
 
     End Sub
 
     ''' <summary>
-    ''' Column widths set the storage limits: Causa holds 5 characters and Año 4. There is no Try,
+    ''' Column widths set the storage limits: Causa holds 5 characters and Año 4. There is no Catch,
     ''' so an existing table makes CREATE TABLE throw to the caller.
     ''' </summary>
     Private Sub CrearListados()
@@ -323,8 +326,11 @@ Final:
         curConn.Open()
 
         comAdd = New OleDbCommand(Comando, curConn)
-        comAdd.ExecuteNonQuery()
-        curConn.Close()
+        Try
+            comAdd.ExecuteNonQuery()
+        Finally
+            curConn.Close()
+        End Try
 
         ' This reuses dbConexion, so the caller must already have created it. Each caller that
         ' gets here does so inside its Try.
