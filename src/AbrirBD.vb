@@ -19,8 +19,12 @@ Public Class AbrirBD
         AbrirArchivo.Multiselect = True
         AbrirArchivo.ShowDialog()
         Archivo = AbrirArchivo.SafeFileName
+        ' A name without the six parts of a case is taken as no file chosen.
+        If UBound(Split(Archivo, "_")) < 5 Then Archivo = ""
         Sistema_de_Cruzamientos.Archivo = Archivo
         If Not Archivo = "" Then
+            ' The case folder is the chosen file's, as when the screen opens.
+            ArchivoPath = AbrirArchivo.FileName.Substring(0, InStrRev(AbrirArchivo.FileName, IO.Path.DirectorySeparatorChar))
             A = Split(Archivo, "_")
             d_Causa = A(0)          'Ponemos el nombre historico de la tabla esto solamente para efectos visuales
             d_Año = A(1)
@@ -71,21 +75,21 @@ Public Class AbrirBD
             Archivo = Transpaso
         End If
 
-
+        ' A name without the six parts of a case is taken as no file chosen.
+        If UBound(Split(Archivo, "_")) < 5 Then Archivo = ""
         Sistema_de_Cruzamientos.Archivo = Archivo
         If Not Archivo = "" Then
-            'Nos traemos la ruta
-            Sistema_de_Cruzamientos.ArchivoPath = AbrirArchivo.FileName
+            'Nos traemos la ruta; a name given in Transpaso stands in the case folder already.
+            If Transpaso = "" Then Sistema_de_Cruzamientos.ArchivoPath = AbrirArchivo.FileName
             ' Keeps the folder with its trailing separator, so "C:\Datos\x.accdb" gives "C:\Datos\".
-            ArchivoPath = ArchivoPath.Substring(0, InStrRev(AbrirArchivo.FileName, IO.Path.DirectorySeparatorChar))
+            ArchivoPath = ArchivoPath.Substring(0, InStrRev(ArchivoPath, IO.Path.DirectorySeparatorChar))
             A = Split(Archivo, "_")
             d_Causa = A(0)
             d_Año = A(1)
             d_Linea = A(2)
             ' Name parts 3, 4 and 5 are year, month and day, and only the first two characters of
             ' part 5 are kept, which drops the extension. For example,
-            ' "C_2020_L1_2020_03_15.accdb" gives "15/03/2020". A name with fewer than six parts
-            ' throws.
+            ' "C_2020_L1_2020_03_15.accdb" gives "15/03/2020".
             d_Fecha = Mid(A(5), 1, 2) + "/" & A(4) + "/" & A(3)
 
             Causa.Text = d_Causa

@@ -27,8 +27,9 @@ Public Class CargaLineas
         Dim c As Integer
         Dim temp As String
         Dim BTemp As Boolean
-        Dim C1(25) As String
-        Dim B(25) As Boolean
+        ' One entry for each row of the grid, however many are typed.
+        Dim C1(Datos.RowCount) As String
+        Dim B(Datos.RowCount) As Boolean
         Dim F1 As Integer
         Dim F2 As Integer
 

@@ -14,7 +14,9 @@ Public Class Cargar
         L = AbrirArchivo.FileNames.Length
         ' A cancelled dialog leaves no file name, so the form closes.
         If L > 0 AndAlso AbrirArchivo.FileNames(0) <> "" Then
-            Abre(AbrirArchivo.FileName)
+            For Each Nombre As String In AbrirArchivo.FileNames
+                Abre(Nombre)
+            Next
         Else
             Close()
         End If
@@ -41,7 +43,9 @@ Public Class Cargar
         Progreso.Visible = True
         k = 0
         FileOpen(1, Arch, OpenMode.Input)
-        Input(1, Buf)
+        On Error GoTo PP
+        ' LineInput reads the whole line; Input would stop at a comma.
+        Buf = LineInput(1)
         A = Split(Buf, vbTab)
         ' The header must name these eleven columns in this order; any mismatch pushes k past F so
         ' no record is read.
@@ -60,9 +64,8 @@ Public Class Cargar
             MsgBox("Error en la ubicacion de los datos")
             k = F + 1
         End If
-        On Error GoTo PP
         Do While F > k
-            Input(1, Buf)
+            Buf = LineInput(1)
             k = k + Len(Buf)
             A = Split(Buf, vbTab)
             ' dd/mm/yyyy becomes yyyymmdd; the characters at positions 3 and 6 are skipped.
@@ -90,8 +93,10 @@ P0:         Progreso.Value = k
         Progreso.Visible = False
 
 ' Also reached by falling through after the loop; only an error forces k to F and resumes so the
-' loop ends.
+' loop ends. Reading past the end of the file ends it so; an error before the end, such as a record
+' with fewer columns, is told first.
 PP:     If Err.Description <> "" Then
+            If Not EOF(1) Then MsgBox("Error en la ubicacion de los datos")
             k = F
             Resume P0
         End If

@@ -68,6 +68,8 @@ Public Class CargarCLARO
             Label3.Text = "Buscando Celdas con datos"
         Catch
             MsgBox("Hoja de Calculo no coincide con la empresa")
+            If xLibro IsNot Nothing Then xLibro.Close(False)
+            If objExcel IsNot Nothing Then objExcel.Quit()
             GoTo Salir
         End Try
 
@@ -105,7 +107,8 @@ Public Class CargarCLARO
                 ' Reading starts at the header row, but the row number is increased before each
                 ' read, so the header itself is never loaded.
                 xFila = k
-                e = .Cells(xFila, 1).Value
+                ' With no header found, k is 0 and e is already empty, so the sheet loads nothing.
+                If k > 0 Then e = .Cells(xFila, 1).Value
                 Do While e <> ""
                     xColumna = 0
                     xFila = xFila + 1
@@ -273,7 +276,8 @@ Public Class CargarCLARO
 
 
                 xFila = k
-                e = .Cells(xFila, 1).Value
+                ' With no header found, k is 0 and e is already empty, so the sheet loads nothing.
+                If k > 0 Then e = .Cells(xFila, 1).Value
                 Do While e <> ""
                     xColumna = 0
                     xFila = xFila + 1

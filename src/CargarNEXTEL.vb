@@ -74,10 +74,9 @@ Public Class CargarNEXTEL
             Kk = xHoja.Cells(5, 4).Value
         End If
 
-        ' The target line is the header cell minus its last two characters, on the assumption that
-        ' it ends in " .".
-        Buscar = Mid(Kk, 1, Len(Kk) - 2)
-        If Mid(Kk, Len(Kk) - 1, 2) = " ." Then Kk = Mid(Kk, 1, Len(Kk) - 2)
+        ' The target line is the header cell without the " ." it may end in.
+        If Strings.Right(Kk, 2) = " ." Then Kk = Mid(Kk, 1, Len(Kk) - 2)
+        Buscar = Kk
         Ñ = FilaD
         Nuevo = xHoja.Cells(Ñ, 1).Value
         ' Row 8 is only tested for emptiness; the counter is bumped first, so the first row read
@@ -95,7 +94,7 @@ Public Class CargarNEXTEL
                     Nuevo = xHoja.Cells(Ñ, 1).Value
                     ' Number normalising strips a trailing " .", up to two leading zeros, then a
                     ' 549 or 54 prefix, e.g. "0054912345678 ." becomes "12345678".
-                    If Mid(Nuevo, Len(Nuevo) - 1, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
+                    If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
@@ -107,7 +106,7 @@ Public Class CargarNEXTEL
                     If Nuevo = Buscar Then
                         objListadosAD.Linea = Nuevo
                         Nuevo = xHoja.Cells(Ñ, 2).Value
-                        If Mid(Nuevo, Len(Nuevo) - 1, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
+                        If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
@@ -118,7 +117,7 @@ Public Class CargarNEXTEL
                     Else
                         objListadosAD.Otro = Nuevo
                         Nuevo = xHoja.Cells(Ñ, 2).Value
-                        If Mid(Nuevo, Len(Nuevo) - 1, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
+                        If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
@@ -134,7 +133,7 @@ Public Class CargarNEXTEL
                     FechaLlamada = Mid(FechaLlamada, 7, 4) & Mid(FechaLlamada, 4, 2) & Mid(FechaLlamada, 1, 2)
                     objListadosAD.Fecha = Trim(FechaLlamada)
 
-                    HoraLlamada = Mid(Nuevo, 11, 10)
+                    HoraLlamada = Trim(Mid(Nuevo, 11, 10))
                     ' Times shorter than 8 characters get a leading "0".
                     If Len(HoraLlamada) < 8 Then HoraLlamada = "0" & HoraLlamada
                     objListadosAD.Hora = Trim(HoraLlamada)
@@ -161,10 +160,13 @@ Public Class CargarNEXTEL
                         objListadosAD.Celda = "- -"
                         objListadosAD.Provincia = "- -"
                     End If
+                Else
+                    ' A call that did not last is not stored: with no line, the check below drops it.
+                    objListadosAD.Linea = ""
                 End If
             Else  '' LEE SMS
                 Nuevo = xHoja.Cells(Ñ, 2).Value
-                If Mid(Nuevo, Len(Nuevo) - 1, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
+                If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                 If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                 If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                 If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
@@ -175,7 +177,7 @@ Public Class CargarNEXTEL
                 If Nuevo = Buscar Then
                     objListadosAD.Linea = Nuevo
                     Nuevo = xHoja.Cells(Ñ, 4).Value
-                    If Mid(Nuevo, Len(Nuevo) - 1, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
+                    If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
@@ -186,7 +188,7 @@ Public Class CargarNEXTEL
                 Else
                     objListadosAD.Otro = Nuevo
                     Nuevo = xHoja.Cells(Ñ, 4).Value
-                    If Mid(Nuevo, Len(Nuevo) - 1, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
+                    If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 3) = "549" Then Nuevo = Mid(Nuevo, 4, Len(Nuevo) - 3)
@@ -201,7 +203,7 @@ Public Class CargarNEXTEL
                 FechaLlamada = Mid(FechaLlamada, 7, 4) & Mid(FechaLlamada, 4, 2) & Mid(FechaLlamada, 1, 2)
                 objListadosAD.Fecha = Trim(FechaLlamada)
 
-                HoraLlamada = Mid(Nuevo, 11, 10)
+                HoraLlamada = Trim(Mid(Nuevo, 11, 10))
                 If Len(HoraLlamada) < 8 Then HoraLlamada = "0" & HoraLlamada
                 objListadosAD.Hora = Trim(HoraLlamada)
 

@@ -97,6 +97,8 @@ Public Class CargarPERSONAL
         'Termino de busqueda de fila y columna donde arrancan los datos
 
         'Comienzo de toma de datos de Hoja de Calculo
+        ' A sheet with no header in its first 30 rows has nothing to load.
+        If Lfila = 0 Then GoTo Fin
         Hfila = Lfila
         With xLibro
             With xHoja
@@ -214,17 +216,15 @@ Public Class CargarPERSONAL
         End With
         'Termino de toma de datos de Hoja de Calculo
 
-        'Cerrar Excel
-        With xLibro
-            .Close(False)
-        End With
-        objExcel.Quit()
+Fin:
+        'Cerrar Excel, also when the workbook is not the carrier's
+        If xLibro IsNot Nothing Then xLibro.Close(False)
+        If objExcel IsNot Nothing Then objExcel.Quit()
         objExcel = Nothing
         xLibro = Nothing
         xHoja = Nothing
         'Cerrar Excel
 
-Fin:
         Me.Close()
 
     End Sub

@@ -43,6 +43,7 @@ Public Class CrearBD
         Dim Fe As String
         Dim c1, c2 As String
         Dim VC As Boolean = True
+        Dim Anterior As String = Archivo
 
         Fe = Fecha.Text
         c1 = Mid(Fe, 3, 1)
@@ -61,15 +62,19 @@ Public Class CrearBD
                     ' must sit.
                     dbName = dbName.Substring(0, InStrRev(dbName, "\")) & "Cruzamientos.accdb"
                     Dim VarAux1 As String = ArchivoPath & Archivo & ".accdb"
-                    ' CopyFile throws if a case with the same name already exists.
-                    My.Computer.FileSystem.CopyFile(dbName, VarAux1)
-                    objListadosAD.CrearBD(Archivo)
-                    d_Año = Año.Text
-                    d_Causa = Causa.Text
-                    d_Linea = Linea.Text
-                    d_Fecha = Fecha.Text
-                    VC = False
-                    Me.Close()
+                    ' A case with the same name is not created again, and the open case stays.
+                    If IO.File.Exists(VarAux1) Then
+                        Archivo = Anterior
+                    Else
+                        My.Computer.FileSystem.CopyFile(dbName, VarAux1)
+                        objListadosAD.CrearBD(Archivo)
+                        d_Año = Año.Text
+                        d_Causa = Causa.Text
+                        d_Linea = Linea.Text
+                        d_Fecha = Fecha.Text
+                        VC = False
+                        Me.Close()
+                    End If
                 End If
             End If
         End If

@@ -529,8 +529,8 @@ Public Class ImpInforme
                 Dim Linea(10) As String
                 ' This local array hides the System.Drawing.Color type for the rest of this Case,
                 ' which is why the values below are written as Drawing.Color. Together with Linea
-                ' it holds eleven series, indices 0 to 10. An eleventh change of line makes Serie
-                ' 11, and indexing either array then throws IndexOutOfRangeException.
+                ' it holds eleven series, indices 0 to 10; lines past the eleventh are left out of
+                ' the chart.
                 Dim Color(10) As Color
                 Dim Serie As Integer
 
@@ -569,24 +569,22 @@ Public Class ImpInforme
                     Grafico2.Series(Serie).Color = Color(Serie)
                     Grafico2.Series(Serie).BorderWidth = 3
 
-                    ' Linea(0) is taken from row 1, the first row plotted.
-                    objGraficoLinAD.IrA(1)
+                    ' Linea(0) is taken from row 0, the first row plotted.
+                    objGraficoLinAD.IrA(0)
                     Linea(Serie) = objGraficoLinAD.Linea
                     ' Starting Borde at Res means no line change has been seen yet.
                     Dim Borde As Integer = Res
-                    ' Rows are read from index 1 through Res. Each point is added to the current
-                    ' series before the line check. So the row where the line changes becomes the
-                    ' last point of the previous series, and the new series starts with the
-                    ' following row.
-                    For I = 1 To Res
+                    ' Rows are read from index 0 through Res - 1. The row where the line changes
+                    ' starts a new series, and its point is added to that series.
+                    For I = 0 To Res - 1
                         objGraficoLinAD.IrA(I)
-                        Grafico2.Series(Serie).Points.Add(objGraficoLinAD.Cantidad)
 
                         If objGraficoLinAD.Linea <> Linea(Serie) Then
                             ' Borde keeps the index of the first line change, or Res when there is
-                            ' none. The date labels below therefore cover only the rows of the
-                            ' first series.
+                            ' none: the count of the first series' rows, which the date labels
+                            ' below cover.
                             If Borde = Res Then Borde = I
+                            If Serie = 10 Then Exit For
                             Serie += 1
                             Grafico2.Series.Add(Serie.ToString)
                             Grafico2.Series(Serie).ChartType = DataVisualization.Charting.SeriesChartType.Line
@@ -595,13 +593,14 @@ Public Class ImpInforme
                             Grafico2.Series(Serie).Points.Clear()
                             Linea(Serie) = objGraficoLinAD.Linea
                         End If
+                        Grafico2.Series(Serie).Points.Add(objGraficoLinAD.Cantidad)
                     Next
                     Grafico2.Printing.PrintPaint(e.Graphics, Rec)
                     ' The + 1 keeps the step at least 1, so the loop always advances. Example:
                     ' Borde 40 gives 40 / 8 = 5, a step of 6, and labels at rows 0, 6, 12 and so
                     ' on. Borde 20 gives 2.5, which VB rounds to even as 2, a step of 3.
                     Dim Incre As Integer = Borde / 8 + 1
-                    For I = 0 To Borde Step Incre
+                    For I = 0 To Borde - 1 Step Incre
                         objGraficoLinAD.IrA(I)
                         Select Case Int(I / Incre)
                             Case 0
@@ -619,7 +618,7 @@ Public Class ImpInforme
                             Case 6
                                 e.Graphics.DrawString(objGraficoLinAD.Fecha, FontIm, Brushes.Black, 640, 770)
                             Case 7
-                                objGraficoLinAD.IrA(Borde)
+                                objGraficoLinAD.IrA(Borde - 1)
                                 e.Graphics.DrawString(objGraficoLinAD.Fecha, FontIm, Brushes.Black, 720, 802)
                         End Select
                     Next
@@ -752,11 +751,12 @@ Public Class ImpInforme
         Ii = Application.StartupPath + IO.Path.DirectorySeparatorChar + "Escudo.jpg"
         ' Escudo.jpg must be in the application's startup folder. Image.FromFile throws
         ' FileNotFoundException if it is missing, and the exception leaves PrintPage. The image is
-        ' loaded again for every page.
+        ' loaded again for every page, and released once drawn.
         Imagen = Image.FromFile(Ii)
 
         ' Replaces the regular font set at the start of PrintPage on every page. FontIm stays bold
         ' after the header, so the page body and the footer are drawn in bold as well.
+        FontIm.Dispose()
         FontIm = New Font("Times New Roman", 12, FontStyle.Bold)
         yPos += e.Graphics.MeasureString(Imprime, FontIm).Height
         Imprime = "====================================================================="
@@ -768,6 +768,8 @@ Public Class ImpInforme
         ' The image is drawn at its own size with its top-left corner at xPos, on the same line as
         ' the centred title.
         e.Graphics.DrawImage(Imagen, xPos, yPos)
+        ' Released at once, so the file is not held while the report is open.
+        Imagen.Dispose()
         yPos += e.Graphics.MeasureString(Imprime, FontIm).Height
         Imprime = objDependenciaAD.Nombre
         Xx = xPos + (Ancho - e.Graphics.MeasureString(Imprime, FontIm).Width) / 2

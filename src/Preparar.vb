@@ -483,9 +483,9 @@ Public Class Preparar
 
                 ' Relleno de Dias con 0 para eMostrar en el Grafico
 
-                For Cdias = Rdia + 1 To CantidadDias
-                    ' Pads each series with zeros up to CantidadDias so that every number covers
-                    ' the same range of days.
+                For Cdias = Rdia + 1 To CantidadDias + 1
+                    ' Pads each series with zeros up to the last day, column CantidadDias + 1, so
+                    ' that every number covers the same range of days.
                     DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(CDate(DiaAMostrar)).Date)
                     FechasLin(i, Cdias) = Mid(DateTime.Parse(CDate(DiaAMostrar)).ToString, 1, 10)
                     CantidadesLin(i, Cdias) = 0
@@ -494,7 +494,7 @@ Public Class Preparar
         Next
 
         Label4.Text = "Preparando Gráficos"
-        Progreso.Maximum = rDias * CantidadDias + 2
+        Progreso.Maximum = rDias * (CantidadDias + 1) + 2
         Progreso.Value = 0
 
         ' Resulta que tengo con actividad que Coinciden en el Periodo
@@ -506,7 +506,7 @@ Public Class Preparar
             ' Each number's series is initialised before its days are added.
             objGraficoLinAD.Inicializar()
 
-            For LDia = 1 To CantidadDias
+            For LDia = 1 To CantidadDias + 1
                 Progreso.Value += +1
 
                 objGraficoLinAD.Fecha = FechasLin(i, LDia)
@@ -553,8 +553,8 @@ Public Class Preparar
             P4 = P(0)
 
             ' When the first token is shorter than 5 characters, the first two tokens are kept.
-            ' "12 345" stays whole, while "12345 X" becomes "12345".
-            If Len(P4) < 5 Then
+            ' "12 345" stays whole, while "12345 X" becomes "12345"; a lone short token stays.
+            If Len(P4) < 5 And UBound(P) > 0 Then
                 P4 = P(0) + " " + P(1)
             End If
 
@@ -592,7 +592,8 @@ Public Class Preparar
             End If
         Next
 
-        ' The last listing record is always written, so the sequence ends on the final position.
+        ' The last listing record is written, so the sequence ends on the final position, unless
+        ' it has no cell.
         P1 = objListadosAD.Linea
         P2 = objListadosAD.Fecha
         P3 = objListadosAD.Hora
@@ -603,7 +604,9 @@ Public Class Preparar
         objCeldasAD.Fecha = P2
         objCeldasAD.Hora = P3
 
-        objCeldasAD.AgregarCelda()
+        If Trim(P4) <> "- -" Then
+            objCeldasAD.AgregarCelda()
+        End If
 
         Application.DoEvents()
 
