@@ -56,7 +56,7 @@ Public Class CargaExcelTests
     End Sub
 
     <Fact>
-    Public Sub Carga_el_libro_de_PERSONAL_como_llamadas_o_como_SMS()
+    Public Sub Carga_el_libro_de_PERSONAL_como_llamadas_o_como_SMS_y_uno_vacio_sin_nada()
         For Each Tipo As String In {"Llamada", "SMS"}
             Using Respuesta As New Dialogos(Path.Combine(Datos, "personal.xlsx")), Pantalla As New CargarPERSONAL
                 Pantalla.Show()
@@ -64,6 +64,11 @@ Public Class CargaExcelTests
                 Pantalla.Cargar.PerformClick()
             End Using
         Next
+        Using Respuesta As New Dialogos(Path.Combine(Datos, "personal_vacio.xlsx")), Pantalla As New CargarPERSONAL
+            Pantalla.Show()
+            Pantalla.Cargar.PerformClick()
+            Assert.Empty(Respuesta.Mensajes)
+        End Using
         Assert.Equal({"3512000001|20160301|09:05:00|3511111111|Saliente|Llamada|NORTE 1|CORDOBA|PERSONAL|12|2016",
                       "3512000002|20160302|10:00:00|3513333333|Entrante|Llamada|- -|- -|PERSONAL|12|2016",
                       "3512000001|20160301|09:05:00|3511111111|Saliente|SMS|SMS|CORDOBA|PERSONAL|12|2016",

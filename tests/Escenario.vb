@@ -20,6 +20,7 @@ Public MustInherit Class Escenario
         Next
         Directory.SetCurrentDirectory(Carpeta)
         Archivo = ""
+        Transpaso = ""
         Using Vencimiento As New Dialogos
             ControlFecha()
         End Using
@@ -47,10 +48,10 @@ Public MustInherit Class Escenario
     End Sub
 
     ''' <summary>
-    ''' Loads a text listing of the tests' data into the open case through Cargar.
+    ''' Loads text listings of the tests' data into the open case through Cargar, all chosen at once.
     ''' </summary>
-    Protected Function CargarListado(ByVal Nombre As String) As List(Of String)
-        Using Pantalla As New Cargar, Respuesta As New Dialogos(Path.Combine(Datos, Nombre))
+    Protected Function CargarListado(ParamArray Nombres() As String) As List(Of String)
+        Using Pantalla As New Cargar, Respuesta As New Dialogos(String.Join(" ", Nombres.Select(Function(Nombre) """" & Path.Combine(Datos, Nombre) & """")))
             Pantalla.Show()
             Pantalla.Buscar.PerformClick()
             Return Respuesta.Mensajes

@@ -21,6 +21,10 @@ Public Class InformeTests
             Pantalla.Show()
             Pantalla.Prepara.PerformClick()
         End Using
+        ' Ten lines more in the chart of the lines of interest, which draws eleven at the most.
+        For Numero As Integer = 1 To 10
+            Filas("INSERT INTO Grafico4 VALUES ('01/03/2016', 1, '35100000" & Numero.ToString("00") & "')")
+        Next
         objInformesAD.Inicializa()
         objInformesAD.IrA(0)
         ' The header's image is read from the program's folder, which here is the test host's.
@@ -39,6 +43,10 @@ Public Class InformeTests
                     Informe.printDocument1_PrintPage(Informe, Evento)
                 End Using
             Loop While Evento.HasMorePages
+            ' Page 7 drew each line of interest's days in its own series.
+            Assert.Equal(11, Informe.Grafico2.Series.Count)
+            Assert.Equal({1.0, 0, 1, 0}, Informe.Grafico2.Series(0).Points)
+            Assert.Equal({0.0, 0, 0, 1}, Informe.Grafico2.Series(1).Points)
         End Using
         File.Delete(Escudo)
         Assert.Equal(8, Paginas.Count)

@@ -38,6 +38,7 @@ Public Class PrincipalTests
                 Ventana.MenuDependencia.PerformClick()
             End Using
             Assert.Equal({"351|DELEGACION CORDOBA|Córdoba"}, Filas("SELECT * FROM Delegacion", "Dependencia.cb"))
+            Assert.Equal(2, New AD_Codigos().BuscarLocalidad("Plata"))
             Assert.Equal("DELEGACION CORDOBA", d_Dependencia)
             Using Respuesta As New Dialogos("DELEGACION ROSARIO", "999")
                 Ventana.MenuDependencia.PerformClick()
