@@ -18,13 +18,8 @@ Public Class CasoTests
         Assert.Equal({"Delegacion"}, Filas("SELECT name FROM sqlite_master WHERE type = 'table'", "Dependencia.cb"))
         Assert.Equal({"12", "2016", "4", "05/03/2016"}, {d_Causa, d_Año, d_Linea, d_Fecha})
         ' The same case again is not created, and the open one stays.
-        Using Pantalla As New CrearBD, Respuesta As New Dialogos
-            Pantalla.Show()
-            Pantalla.Causa.Text = "12"
-            Pantalla.Año.Text = "2016"
-            Pantalla.Linea.Text = "4"
-            Pantalla.Fecha.Text = "05/03/2016"
-            Pantalla.Crear.PerformClick()
+        Using Respuesta As New Dialogos
+            CrearCaso()
             Assert.Equal({"Error en la creación de la BD"}, Respuesta.Mensajes)
         End Using
         Assert.Equal("12_2016_4_2016_03_05.accdb", Archivo)
