@@ -121,12 +121,10 @@ L0:
 
         rutaArchivo = ArchivoPath & Archivo
 
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & rutaArchivo & ";Persist Security Info=False ")
 
         varSQL = "INSERT INTO Celdas (Celda, Fecha, Hora, Linea) VALUES (? , ? , ? , ? )"
-        dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         ' Jet binds "?" parameters by position, so they must be added in the column order of the
@@ -174,14 +172,12 @@ L0:
         Dim rutaArchivo As String
         rutaArchivo = ArchivoPath & Archivo
 
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & rutaArchivo & ";Persist Security Info=False ")
         Try
             ' Removes every row in Celdas, not only the current cell. A failure here is taken as a
             ' missing table and creates it.
             varSQL = "DELETE FROM Celdas"
-            dbComando = New OleDbCommand(varSQL, dbConexion)
             dbConexion.Open()
             dbStandard = New OleDbCommand(varSQL, dbConexion)
             dbStandard.ExecuteNonQuery()
@@ -198,15 +194,13 @@ L0:
         Dim rutaArchivo As String
         rutaArchivo = ArchivoPath & Archivo
 
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & rutaArchivo & ";Persist Security Info=False ")
 
         ' The first and last parameters both take AD_Celda, so the key never changes and every row
         ' with that Celda gets the new Fecha and Hora. Linea is left as it was.
         varSQL = "UPDATE Celdas SET Celda = ? , Fecha = ?, Hora = ? WHERE Celda = ?"
 
-        dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         dbStandard.Parameters.AddWithValue("?", If(AD_Celda, ""))
@@ -227,15 +221,13 @@ L0:
 
         rutaArchivo = ArchivoPath & Archivo
 
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & rutaArchivo & ";Persist Security Info=False ")
 
         'Creación de la tabla
         varSQL = "CREATE TABLE Celdas(Celda char(50), Fecha char(10), Hora char(10), Linea char(20)) "
 
         ' Fecha char(10) has room for the 8 characters of yyyyMMdd.
-        dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         Try

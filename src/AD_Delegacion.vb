@@ -76,15 +76,13 @@ Public Class AD_Delegacion
     Public Sub ModificarDep()
 
         Dim varSQL As String
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider = Microsoft.Jet.OLEDB.4.0;Data Source=Dependencia.cb;Persist Security Info=False ")
 
         ' With no WHERE clause this changes every row, so it relies on the table holding a single
         ' delegation. On an empty table it changes nothing.
         varSQL = "UPDATE Delegacion SET Codigo = ? , Delegacion = ? , Localidad = ?"
 
-        dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         ' Parameters bind by position: Codigo, then Delegacion, then Localidad.
@@ -105,13 +103,11 @@ Public Class AD_Delegacion
     Public Sub NuevaDep()
 
         Dim varSQL As String
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider = Microsoft.Jet.OLEDB.4.0;Data Source=Dependencia.cb;Persist Security Info=False ")
 
         varSQL = "INSERT INTO Delegacion (Codigo, Delegacion, Localidad) VALUES (? , ? , ? )"
 
-        dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         dbStandard.Parameters.AddWithValue("?", If(AD_Codigo, ""))
@@ -127,17 +123,13 @@ Public Class AD_Delegacion
     Private Sub CrearDep()
         Dim varSQL As String
 
-        Dim rutaArchivo As String = ArchivoPath & Archivo
-
-        Dim dbComando As OleDbCommand
-        Dim dbStandard As New OleDbCommand
+        Dim dbStandard As OleDbCommand
         Dim dbConexion As New OleDbConnection("Provider = Microsoft.Jet.OLEDB.4.0;Data Source=Dependencia.cb;Persist Security Info=False ")
 
         'Creación de la tabla
         varSQL = "CREATE TABLE Delegacion (Codigo Char(4), Delegacion Char(50), Localidad Char(20)) "
 
         ' Codigo holds at most 4 characters, Delegacion 50 and Localidad 20.
-        dbComando = New OleDbCommand(varSQL, dbConexion)
         dbConexion.Open()
         dbStandard = New OleDbCommand(varSQL, dbConexion)
         Try

@@ -86,11 +86,9 @@ L0:
     Public Sub AgregarListado()
         Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
         Dim st_ConsultaSQL As String
-        Dim cmdInsert As OleDbCommand
-        Dim DbCommand As New OleDbCommand
+        Dim DbCommand As OleDbCommand
         Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
         st_ConsultaSQL = "INSERT INTO Grafico3 (Fecha, Cantidad) VALUES (?, ?)"
-        cmdInsert = New OleDbCommand(st_ConsultaSQL, DbConnection)
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
         ' OleDb binds ? placeholders by position, not by name, so the values must be added in the
@@ -109,13 +107,11 @@ L0:
     Public Sub BorrarGrafico()
         Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
         Dim st_ConsultaSQL As String
-        Dim cmdInsert As OleDbCommand
-        Dim DbCommand As New OleDbCommand
+        Dim DbCommand As OleDbCommand
         Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
 
         Try
             st_ConsultaSQL = "DELETE FROM Grafico3"
-            cmdInsert = New OleDbCommand(st_ConsultaSQL, DbConnection)
             DbConnection.Open()
             DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
             DbCommand.ExecuteNonQuery()
@@ -138,13 +134,11 @@ L0:
 
         Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
         Dim st_ConsultaSQL As String
-        Dim cmdCrear As OleDbCommand
-        Dim DbCommand As New OleDbCommand
+        Dim DbCommand As OleDbCommand
         Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
 
         'Crea una tabla en la base con los campos pedidos 
         st_ConsultaSQL = "CREATE TABLE Grafico3 (Fecha char(10),  Cantidad int) "
-        cmdCrear = New OleDbCommand(st_ConsultaSQL, DbConnection)
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
         Try

@@ -97,8 +97,7 @@ Public Class AD_Informes
 
     Public Sub AgregarInforme()
         Dim st_ConsultaSQL As String
-        Dim cmdInsert As OleDbCommand
-        Dim DbCommand As New OleDbCommand
+        Dim DbCommand As OleDbCommand
         Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
         Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
 
@@ -106,7 +105,6 @@ Public Class AD_Informes
         ' in exactly this column order. A Nothing value is stored as "".
         st_ConsultaSQL = "INSERT INTO Informe (Empresa,FechaIni,HoraIni,FechaFin,HoraFin,Total,Entrantes,Salientes,SMS,Voz,TotalLin) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
 
-        cmdInsert = New OleDbCommand(st_ConsultaSQL, DbConnection)
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
         DbCommand.Parameters.AddWithValue("@Empresa", If(AD_Empresa, ""))
@@ -134,13 +132,11 @@ Public Class AD_Informes
     Public Sub BorrarInforme()
         Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
         Dim st_ConsultaSQL As String
-        Dim cmdInsert As OleDbCommand
-        Dim DbCommand As New OleDbCommand
+        Dim DbCommand As OleDbCommand
         Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
 
         Try
             st_ConsultaSQL = "DELETE FROM Informe"
-            cmdInsert = New OleDbCommand(st_ConsultaSQL, DbConnection)
             DbConnection.Open()
             DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)
             DbCommand.ExecuteNonQuery()
@@ -159,16 +155,11 @@ Public Class AD_Informes
     Private Sub CrearInformes()
         Dim st_Archivo As String = Comun.ArchivoPath & Comun.Archivo
         Dim st_ConsultaSQL As String
-        Dim cmdCrear As OleDbCommand
-        Dim DbCommand As New OleDbCommand
-        Dim st_Filtro As String
+        Dim DbCommand As OleDbCommand
         Dim DbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False ")
-        st_Filtro = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & st_Archivo & ";Persist Security Info=False "
 
         'Crea una tabla en la base con los campos pedidos 
         st_ConsultaSQL = "CREATE TABLE Informe(Empresa char(25), FechaIni char(10), HoraIni char(8), FechaFin char(10), HoraFin char(8), Total char(10), Entrantes char(10), Salientes char(10), SMS char(10), Voz char(10), TotalLin char(10)) "
-
-        cmdCrear = New OleDbCommand(st_ConsultaSQL, DbConnection)
 
         DbConnection.Open()
         DbCommand = New OleDbCommand(st_ConsultaSQL, DbConnection)

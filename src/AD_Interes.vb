@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports System.Data.Odbc
 
 ''' <summary>
 ''' Wraps the Interes table (Numero, Llamadas). AD_Numero and AD_Llamadas hold one record: IrA fills
@@ -90,13 +89,12 @@ Public Class AD_Interes
 
         ArchivoSel = ArchivoPath & Archivo
 
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         Dim curConn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
                                                              ArchivoSel & _
                                                              ";Persist Security Info=False ")
         Comando = "INSERT INTO Interes (Numero, Llamadas) VALUES (?, ?)"
 
-        Dim comCreate As New OleDbCommand(Comando, curConn)
 
         curConn.Open()
 
@@ -120,7 +118,7 @@ Public Class AD_Interes
 
         ArchivoSel = ArchivoPath & Archivo
 
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         Dim curConn As OleDbConnection = New OleDb.OleDbConnection( _
             "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
             ArchivoSel & ";Persist Security Info=False ")
@@ -132,7 +130,6 @@ Public Class AD_Interes
                   " WHERE Numero = ?"
 
 
-        Dim comCreate As New OleDbCommand(Comando, curConn)
         curConn.Open()
         comAdd = New OleDbCommand(Comando, curConn)
         comAdd.Parameters.AddWithValue("@Numero", If(AD_Numero, ""))
@@ -205,7 +202,7 @@ Public Class AD_Interes
         Dim curConn As OleDbConnection
 
         ArchivoSel = ArchivoPath & Archivo
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         curConn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
                                             ArchivoSel & _
                                              ";Persist Security Info=False ")
@@ -214,7 +211,6 @@ Public Class AD_Interes
             ' Errors here are swallowed, for example when the table already exists, so the SELECT
             ' below still runs.
             Comando = "CREATE TABLE Interes(Numero char(15), Llamadas int) "
-            Dim comCreate As New OleDbCommand(Comando, curConn)
             curConn.Open()
 
             comAdd = New OleDbCommand(Comando, curConn)
@@ -222,7 +218,6 @@ Public Class AD_Interes
             curConn.Close()
         Catch
             curConn.Close()
-            Res = Res
         End Try
         ArchivoSel = ArchivoPath & Archivo
         dbConexion = New System.Data.OleDb.OleDbConnection

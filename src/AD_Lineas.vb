@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports System.Data.Odbc
 
 
 ''' <summary>
@@ -90,13 +89,12 @@ Public Class AD_Lineas
 
         ArchivoSel = ArchivoPath & Archivo
 
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         Dim curConn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
                                                              ArchivoSel & _
                                                              ";Persist Security Info=False ")
         Comando = "INSERT INTO Lineas (Numero, Llamadas) VALUES (?, ?)"
 
-        Dim comCreate As New OleDbCommand(Comando, curConn)
         curConn.Open()
 
         comAdd = New OleDbCommand(Comando, curConn)
@@ -116,7 +114,7 @@ Public Class AD_Lineas
 
         ArchivoSel = ArchivoPath & Archivo
 
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         Dim curConn As OleDbConnection = New OleDb.OleDbConnection( _
             "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
             ArchivoSel & ";Persist Security Info=False ")
@@ -129,7 +127,6 @@ Public Class AD_Lineas
                   " WHERE Numero = ?"
 
 
-        Dim comCreate As New OleDbCommand(Comando, curConn)
         curConn.Open()
         comAdd = New OleDbCommand(Comando, curConn)
         comAdd.Parameters.AddWithValue("@Numero", If(AD_Numero, ""))
@@ -153,14 +150,13 @@ Public Class AD_Lineas
 
         ArchivoSel = ArchivoPath & Archivo
 
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         Dim curConn As OleDbConnection = New OleDb.OleDbConnection( _
             "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
             ArchivoSel & _
             ";Persist Security Info=False ")
         Try
             Comando = "DELETE FROM Lineas"
-            Dim comCreate As New OleDbCommand(Comando, curConn)
             curConn.Open()
 
             comAdd = New OleDbCommand(Comando, curConn)
@@ -183,12 +179,11 @@ Public Class AD_Lineas
         Dim curConn As OleDbConnection
 
         ArchivoSel = ArchivoPath & Archivo
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         curConn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
                                             ArchivoSel & _
                                              ";Persist Security Info=False ")
         Comando = "CREATE TABLE Lineas(Numero char(15), Llamadas int) "
-        Dim comCreate As New OleDbCommand(Comando, curConn)
         curConn.Open()
 
         comAdd = New OleDbCommand(Comando, curConn)

@@ -1,7 +1,4 @@
 Imports System.Data.OleDb
-Imports System.Data.Odbc
-Imports System.Data.SqlClient
-Imports System.IO
 ''' <summary>
 ''' Wraps the Listados table of call records. Eleven fields are buffered per record, and each query
 ''' replaces dbDataSet, which IrA then reads by position.
@@ -261,7 +258,7 @@ Final:
                         Mid(AD_Celda, Posicion + 1, Len(AD_Celda))
         End If
 
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         Dim curConn As OleDbConnection = New OleDbConnection( _
             "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
             ArchivoSel & _
@@ -272,7 +269,6 @@ Final:
                   "VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
 
 
-        Dim comCreate As New OleDbCommand(Comando, curConn)
         curConn.Open()
         comAdd = New OleDbCommand(Comando, curConn)
         comAdd.Parameters.AddWithValue("@Linea", If(AD_Linea, ""))
@@ -305,7 +301,7 @@ Final:
         Dim curConn As OleDbConnection
 
         ArchivoSel = ArchivoPath & Archivo
-        Dim comAdd As New OleDbCommand
+        Dim comAdd As OleDbCommand
         curConn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
                                             ArchivoSel & _
                                              ";Persist Security Info=False ")
@@ -322,7 +318,6 @@ Final:
                   "Causa char(5), " & _
                   "Año char(4)) "
 
-        Dim comCreate As New OleDbCommand(Comando, curConn)
         curConn.Open()
 
         comAdd = New OleDbCommand(Comando, curConn)

@@ -1,7 +1,4 @@
 Imports Microsoft.Office.Interop
-Imports Microsoft.VisualBasic.Interaction
-Imports Microsoft.VisualBasic.FileIO
-Imports System.Data.OleDb
 
 Public Class CargarCLARO
     Friend ExcelGlobal_definst As New Microsoft.Office.Interop.Excel.Global
