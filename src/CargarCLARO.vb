@@ -1,7 +1,6 @@
 Imports Microsoft.Office.Interop
 
 Public Class CargarCLARO
-    Friend ExcelGlobal_definst As New Microsoft.Office.Interop.Excel.Global
 
     Private objExcel As Excel.Application
     Private xLibro As Excel.Workbook
@@ -34,7 +33,6 @@ Public Class CargarCLARO
         Dim CelLinea As Integer
         Dim Fecha As String
         Dim Hora As String
-        Dim fIgnorar As Boolean
         Dim MatrizCadena(20) As String
         Dim nPalabras As Integer
         Dim xParte As Integer
@@ -61,7 +59,6 @@ Public Class CargarCLARO
             ' If the file does not open or has no "Salientes" sheet, the Catch shows a message and
             ' jumps to Salir, which closes the form.
             xHoja = objExcel.Worksheets("Salientes")
-            fIgnorar = False
             Label3.Text = "Buscando Celdas con datos"
         Catch
             MsgBox("Hoja de Calculo no coincide con la empresa")
@@ -240,7 +237,6 @@ Public Class CargarCLARO
         xLibro = objExcel.Workbooks.Open(Arcc)
         xHoja = objExcel.Worksheets("Entrantes")
 
-        fIgnorar = False
         Label3.Text = "Buscando Celdas con datos"
 
         'Busco la celda donde comienzan los datos

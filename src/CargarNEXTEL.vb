@@ -3,7 +3,6 @@
 ''' row for the current case and year shown in the disabled fields.
 ''' </summary>
 Public Class CargarNEXTEL
-    Friend ExcelGlobal_definst As New Microsoft.Office.Interop.Excel.Global
     Dim objExcel            As Microsoft.Office.Interop.Excel.Application
     Dim xLibro              As Microsoft.Office.Interop.Excel.Workbook
     Dim xHoja               As Microsoft.Office.Interop.Excel.Worksheet
@@ -34,8 +33,6 @@ Public Class CargarNEXTEL
         Dim Coma As Integer
         Dim Kk As String
         Dim FilaD As Integer
-        Dim FilaF As Integer
-        Dim Rayita As Boolean
         Dim Ñ As Integer
         Dim ColE As Integer
         Dim Nuevo As String
@@ -58,14 +55,12 @@ Public Class CargarNEXTEL
             objExcel = New Microsoft.Office.Interop.Excel.Application
             xLibro = objExcel.Workbooks.Open(Arcc)
             xHoja = objExcel.Worksheets(1)
-            Rayita = False
             Label3.Text = "Buscando Celdas con datos"
         Catch
             MsgBox("Hoja de Calculo no coincide con la empresa")
             GoTo Salida1
         End Try
         FilaD = 8
-        FilaF = 6
 
         ' Call sheets hold the target line in D6, SMS sheets in D5.
         If Tipo_Dato.SelectedItem.ToString = "Llamada" Then

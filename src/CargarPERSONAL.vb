@@ -1,8 +1,6 @@
 Imports Microsoft.Office.Interop
 Public Class CargarPERSONAL
 
-    Friend ExcelGlobal_definst As New Excel.Global
-
     Dim objExcel As Excel.Application
     Dim xLibro As Excel.Workbook
     Dim xHoja As Excel.Worksheet
@@ -50,8 +48,6 @@ Public Class CargarPERSONAL
         Dim codla As String
         Dim hora2 As String
 
-        Dim libro_abiertoDT1 As Boolean
-
         Try
 
             'Inicio de extraccion de datos de hoja de calculo
@@ -59,7 +55,6 @@ Public Class CargarPERSONAL
             xLibro = objExcel.Workbooks.Open(Arcc)
             ' The workbook must have a sheet named "Resultado", otherwise the form closes.
             xHoja = objExcel.Worksheets("Resultado")
-            libro_abiertoDT1 = False
             Label3.Text = "Buscando Celdas con datos"
 
         Catch

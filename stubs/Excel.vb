@@ -5,9 +5,6 @@ Imports ExcelDataReader
 
 Namespace Global.Microsoft.Office.Interop.Excel
 
-    Public Class [Global]
-    End Class
-
     Public Class Application
         Public ReadOnly Workbooks As New Workbooks
 
