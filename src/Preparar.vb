@@ -8,12 +8,6 @@ Public Class Preparar
     Dim B As String
     Dim rDia As Integer
     Dim CantidadDias As Integer
-    Dim DiaIni As Integer
-    Dim MesIni As Integer
-    Dim AñoIni As Integer
-    Dim diaFin As Integer
-    Dim mesFin As Integer
-    Dim AñoFin As Integer
 
     ''' <summary>
     ''' Activated runs every time the form regains focus, so the fields and chart initialisation are
@@ -317,9 +311,6 @@ Public Class Preparar
         ' Optener Fecha para el Eje X
         objListadosAD.IrA(0)
 
-        ' Rdia and rDia are the same field, because Visual Basic names ignore case. It is distinct
-        ' from the local rDias.
-        Rdia = Rdia + 0
         ReDim NumerosPro(CantidadDias)
         ReDim NumerosLin(CantidadDias)
         ReDim DiasXsem(6)
@@ -335,8 +326,8 @@ Public Class Preparar
 
         ' Invariant: NumerosPro(k) is the start date plus k days. This holds only because the
         ' listing is sorted ascending.
-        NumerosPro(Rdia) = DateTime.Parse(objListadosAD.Fecha).Date.ToString
-        NumerosLin(Rdia) = 0
+        NumerosPro(rDia) = DateTime.Parse(objListadosAD.Fecha).Date.ToString
+        NumerosLin(rDia) = 0
 
         ' Optener Cantidad de Lllamadas para el Eje Y
         For i = 0 To Res
@@ -348,24 +339,24 @@ Public Class Preparar
 
             ' Days with no records get a zero slot. Rows on the 1st and the 4th leave the 2nd and
             ' 3rd at 0, and the 4th starts at 1.
-            If NumerosPro(Rdia) <> DateTime.Parse(objListadosAD.Fecha).Date.ToString Then
-                DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(NumerosPro(Rdia)).Date)
+            If NumerosPro(rDia) <> DateTime.Parse(objListadosAD.Fecha).Date.ToString Then
+                DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(NumerosPro(rDia)).Date)
                 Do Until DiaAMostrar = DateTime.Parse(objListadosAD.Fecha).Date
-                    Rdia = Rdia + 1
-                    NumerosPro(Rdia) = DiaAMostrar.ToString
-                    NumerosLin(Rdia) = 0
-                    DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(NumerosPro(Rdia)).Date)
+                    rDia = rDia + 1
+                    NumerosPro(rDia) = DiaAMostrar.ToString
+                    NumerosLin(rDia) = 0
+                    DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(NumerosPro(rDia)).Date)
                 Loop
-                Rdia = Rdia + 1
-                NumerosPro(Rdia) = DateTime.Parse(objListadosAD.Fecha).Date.ToString
-                NumerosLin(Rdia) = 1
+                rDia = rDia + 1
+                NumerosPro(rDia) = DateTime.Parse(objListadosAD.Fecha).Date.ToString
+                NumerosLin(rDia) = 1
             Else
-                NumerosLin(Rdia) = NumerosLin(Rdia) + 1
+                NumerosLin(rDia) = NumerosLin(rDia) + 1
             End If
 
             ' Val reads the leading digits of the date text. That is the day of month only when
             ' the culture writes the day first.
-            DiasXHs(Val(NumerosPro(Rdia))) = DiasXHs(Val(NumerosPro(Rdia))) + 1
+            DiasXHs(Val(NumerosPro(rDia))) = DiasXHs(Val(NumerosPro(rDia))) + 1
         Next
 
         'SEMANA
@@ -446,48 +437,48 @@ Public Class Preparar
                 ' Posiciona el Listado de Llamadas en la Primer Llamada
                 objListadosAD.IrA(0)
 
-                Rdia = 0
+                rDia = 0
                 ' Starting one day before FechaIni makes the first record always open a new day.
                 ' Column 1 is then FechaIni, column k is FechaIni plus k minus 1, and column 0
                 ' stays unused.
                 DiaAMostrar = CDate(objInformesAD.FechaIni)
-                DiaAMostrar = DateAdd(DateInterval.Day, -1, DateTime.Parse(CDate(DiaAMostrar)).Date)
+                DiaAMostrar = DateAdd(DateInterval.Day, -1, DiaAMostrar.Date)
 
-                For CDias = 0 To LocalizoNumero - 1
-                    objListadosAD.IrA(CDias)
+                For Cdias = 0 To LocalizoNumero - 1
+                    objListadosAD.IrA(Cdias)
 
                     ' Equality holds only when Fecha parses to midnight, that is, when it has no
                     ' time part.
                     If DateTime.Parse(objListadosAD.Fecha) <> DiaAMostrar Then
-                        DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(CDate(DiaAMostrar)).Date)
+                        DiaAMostrar = DateAdd(DateInterval.Day, 1, DiaAMostrar.Date)
 
                         Do While DateTime.Parse(objListadosAD.Fecha) > DiaAMostrar
-                            Rdia = Rdia + 1
+                            rDia = rDia + 1
 
                             ' The first 10 characters keep the date part of the text in a
                             ' dd/MM/yyyy culture.
-                            FechasLin(i, Rdia) = Mid(DateTime.Parse(CDate(DiaAMostrar)).ToString, 1, 10)
-                            CantidadesLin(i, Rdia) = 0
-                            DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(CDate(DiaAMostrar)).Date)
+                            FechasLin(i, rDia) = Mid(DiaAMostrar.ToString, 1, 10)
+                            CantidadesLin(i, rDia) = 0
+                            DiaAMostrar = DateAdd(DateInterval.Day, 1, DiaAMostrar.Date)
                         Loop
 
-                        Rdia = Rdia + 1
+                        rDia = rDia + 1
 
-                        FechasLin(i, Rdia) = objListadosAD.Fecha
-                        CantidadesLin(i, Rdia) = 1
+                        FechasLin(i, rDia) = objListadosAD.Fecha
+                        CantidadesLin(i, rDia) = 1
                     Else
-                        CantidadesLin(i, Rdia) = CantidadesLin(i, Rdia) + 1
+                        CantidadesLin(i, rDia) = CantidadesLin(i, rDia) + 1
                     End If
 
                 Next
 
                 ' Relleno de Dias con 0 para eMostrar en el Grafico
 
-                For Cdias = Rdia + 1 To CantidadDias + 1
+                For Cdias = rDia + 1 To CantidadDias + 1
                     ' Pads each series with zeros up to the last day, column CantidadDias + 1, so
                     ' that every number covers the same range of days.
-                    DiaAMostrar = DateAdd(DateInterval.Day, 1, DateTime.Parse(CDate(DiaAMostrar)).Date)
-                    FechasLin(i, Cdias) = Mid(DateTime.Parse(CDate(DiaAMostrar)).ToString, 1, 10)
+                    DiaAMostrar = DateAdd(DateInterval.Day, 1, DiaAMostrar.Date)
+                    FechasLin(i, Cdias) = Mid(DiaAMostrar.ToString, 1, 10)
                     CantidadesLin(i, Cdias) = 0
                 Next
             End If
@@ -507,7 +498,7 @@ Public Class Preparar
             objGraficoLinAD.Inicializar()
 
             For LDia = 1 To CantidadDias + 1
-                Progreso.Value += +1
+                Progreso.Value += 1
 
                 objGraficoLinAD.Fecha = FechasLin(i, LDia)
                 objGraficoLinAD.Cantidad = CantidadesLin(i, LDia)
