@@ -6,14 +6,10 @@ Imports System.Drawing.Printing
 Public Class ImpInforme
     Private WithEvents printDocument1 As New PrintDocument
     Private printPreviewDialog1 As New PrintPreviewDialog
-    Private documentContents As String
-    Private stringToPrint As String
-    Private documentFinal As String
-    Private Salto = vbCrLf
 
     Dim FontIm As Font
     Dim Imagen As Image
-    Dim Ii As String
+    Dim RutaEscudo As String
 
     Dim Imprime As String
     Dim xPos As Single
@@ -37,7 +33,6 @@ Public Class ImpInforme
         Margen = New Printing.Margins(150, 10, 80, 20)
         printDocument1.DefaultPageSettings.Margins = Margen
 
-        documentFinal = stringToPrint
         printPreviewDialog1.Document = printDocument1
         printPreviewDialog1.Height = Me.Height
         printPreviewDialog1.Width = Me.Width
@@ -53,10 +48,7 @@ Public Class ImpInforme
     ''' HasMorePages. Every page starts at xPos 140 and yPos 80 with a fresh regular font.
     ''' </summary>
     Public Sub printDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles printDocument1.PrintPage
-        Dim TopeL As Integer
-        Dim Tope As Integer
         Dim I As Integer
-        Dim N As Integer
         Dim Espacio As Double
         ' Mar holds twice each column centre's offset from xPos. Cells are centred on xPos +
         ' Mar(k) / 2, that is 315, 465 and 590. Mar(0) is not used.
@@ -64,8 +56,6 @@ Public Class ImpInforme
         Mar(2) = 650
         Mar(3) = 900
 
-        TopeL = 40
-        Tope = 0
         Espacio = 1.8
 
         Ancho = e.MarginBounds.Width
@@ -748,11 +738,11 @@ Public Class ImpInforme
 
     End Sub
     Private Sub Encabezado(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Ii = Application.StartupPath + IO.Path.DirectorySeparatorChar + "Escudo.jpg"
+        RutaEscudo = Application.StartupPath + IO.Path.DirectorySeparatorChar + "Escudo.jpg"
         ' Escudo.jpg must be in the application's startup folder. Image.FromFile throws
         ' FileNotFoundException if it is missing, and the exception leaves PrintPage. The image is
         ' loaded again for every page, and released once drawn.
-        Imagen = Image.FromFile(Ii)
+        Imagen = Image.FromFile(RutaEscudo)
 
         ' Replaces the regular font set at the start of PrintPage on every page. FontIm stays bold
         ' after the header, so the page body and the footer are drawn in bold as well.
