@@ -1,6 +1,5 @@
 Public Class Cargar
     Dim A(20) As String
-    Dim Ho As String
     Dim Fe As String
 
     Private Sub Buscar_Click(sender As System.Object, e As System.EventArgs) Handles Buscar.Click
@@ -30,7 +29,6 @@ Public Class Cargar
         Dim Buf As String
         Dim F As Integer
         Dim k As Long
-        Dim B(10) As String
 
         objListadosAD.Inicializar()
         k = 0
@@ -69,7 +67,7 @@ Public Class Cargar
             k = k + Len(Buf)
             A = Split(Buf, vbTab)
             ' dd/mm/yyyy becomes yyyymmdd; the characters at positions 3 and 6 are skipped.
-            Fe = Mid(A(1), 7, 4) & "" & Mid(A(1), 4, 2) & "" & Mid(A(1), 1, 2)
+            Fe = Mid(A(1), 7, 4) & Mid(A(1), 4, 2) & Mid(A(1), 1, 2)
             objListadosAD.Linea = A(0)
             objListadosAD.Fecha = Fe
             objListadosAD.Hora = A(2)
