@@ -3,7 +3,7 @@
 ''' </summary>
 Public NotInheritable Class Acerca
 
-    Private Sub AboutBox1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Acerca_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Establece el título del cuadro de diálogo.
         Dim ApplicationTitle As String
         ' An empty Title attribute falls back to the assembly file name without its extension.

@@ -1,6 +1,6 @@
 Public Class CargaLineas
 
-    Private Sub CargaLieas_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub CargaLineas_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         Me.Width = 546
         Me.Height = 476
     End Sub

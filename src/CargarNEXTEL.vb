@@ -31,9 +31,9 @@ Public Class CargarNEXTEL
         Dim Celda As String
         Dim Provincia As String
         Dim Coma As Integer
-        Dim Kk As String
+        Dim Cabecera As String
         Dim FilaD As Integer
-        Dim Ñ As Integer
+        Dim Fila As Integer
         Dim ColE As Integer
         Dim Nuevo As String
         Dim Buscar As String
@@ -64,29 +64,29 @@ Public Class CargarNEXTEL
 
         ' Call sheets hold the target line in D6, SMS sheets in D5.
         If Tipo_Dato.SelectedItem.ToString = "Llamada" Then
-            Kk = xHoja.Cells(6, 4).Value
+            Cabecera = xHoja.Cells(6, 4).Value
         Else
-            Kk = xHoja.Cells(5, 4).Value
+            Cabecera = xHoja.Cells(5, 4).Value
         End If
 
         ' The target line is the header cell without the " ." it may end in.
-        If Strings.Right(Kk, 2) = " ." Then Kk = Mid(Kk, 1, Len(Kk) - 2)
-        Buscar = Kk
-        Ñ = FilaD
-        Nuevo = xHoja.Cells(Ñ, 1).Value
+        If Strings.Right(Cabecera, 2) = " ." Then Cabecera = Mid(Cabecera, 1, Len(Cabecera) - 2)
+        Buscar = Cabecera
+        Fila = FilaD
+        Nuevo = xHoja.Cells(Fila, 1).Value
         ' Row 8 is only tested for emptiness; the counter is bumped first, so the first row read
         ' is 9. Reading stops at the first row whose column 1 is blank.
         Do Until Nuevo = ""
             ColE = 0
-            Ñ = Ñ + 1
-            Label3.Text = "Leyendo registro número " & Ñ
-            Nuevo = xHoja.Cells(Ñ, 1).Value
+            Fila = Fila + 1
+            Label3.Text = "Leyendo registro número " & Fila
+            Nuevo = xHoja.Cells(Fila, 1).Value
             If Tipo_Dato.SelectedItem.ToString = "Llamada" Then
-                Nuevo = xHoja.Cells(Ñ, 5).Value
+                Nuevo = xHoja.Cells(Fila, 5).Value
                 ColE = Val(Nuevo)
                 ' Only call rows whose column 5 holds a positive number are parsed.
                 If ColE > 0 Then
-                    Nuevo = xHoja.Cells(Ñ, 1).Value
+                    Nuevo = xHoja.Cells(Fila, 1).Value
                     ' Number normalising strips a trailing " .", up to two leading zeros, then a
                     ' 549 or 54 prefix, e.g. "0054912345678 ." becomes "12345678".
                     If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
@@ -100,7 +100,7 @@ Public Class CargarNEXTEL
                     ' the other party; otherwise column 2 is the line and the row is incoming.
                     If Nuevo = Buscar Then
                         objListadosAD.Linea = Nuevo
-                        Nuevo = xHoja.Cells(Ñ, 2).Value
+                        Nuevo = xHoja.Cells(Fila, 2).Value
                         If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
@@ -111,7 +111,7 @@ Public Class CargarNEXTEL
                         objListadosAD.EntSal = "Saliente"
                     Else
                         objListadosAD.Otro = Nuevo
-                        Nuevo = xHoja.Cells(Ñ, 2).Value
+                        Nuevo = xHoja.Cells(Fila, 2).Value
                         If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                         If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
@@ -122,7 +122,7 @@ Public Class CargarNEXTEL
                         objListadosAD.EntSal = "Entrante"
                     End If
 
-                    Nuevo = xHoja.Cells(Ñ, 4).Value
+                    Nuevo = xHoja.Cells(Fila, 4).Value
                     FechaLlamada = Mid(Nuevo, 1, 10)
                     ' The first ten characters are read as dd/mm/yyyy and stored as yyyymmdd.
                     FechaLlamada = Mid(FechaLlamada, 7, 4) & Mid(FechaLlamada, 4, 2) & Mid(FechaLlamada, 1, 2)
@@ -135,7 +135,7 @@ Public Class CargarNEXTEL
 
                     objListadosAD.Tipo = "Llamada"
 
-                    Nuevo = xHoja.Cells(Ñ, 6).Value
+                    Nuevo = xHoja.Cells(Fila, 6).Value
                     ' An empty cell becomes "- -", which has no "<>" and so falls to the
                     ' placeholder branch.
                     If Nuevo = "" Then Nuevo = "- -"
@@ -160,7 +160,7 @@ Public Class CargarNEXTEL
                     objListadosAD.Linea = ""
                 End If
             Else  '' LEE SMS
-                Nuevo = xHoja.Cells(Ñ, 2).Value
+                Nuevo = xHoja.Cells(Fila, 2).Value
                 If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                 If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                 If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
@@ -171,7 +171,7 @@ Public Class CargarNEXTEL
                 ' Same rule for SMS, with columns 2 and 4 as the two numbers.
                 If Nuevo = Buscar Then
                     objListadosAD.Linea = Nuevo
-                    Nuevo = xHoja.Cells(Ñ, 4).Value
+                    Nuevo = xHoja.Cells(Fila, 4).Value
                     If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
@@ -182,7 +182,7 @@ Public Class CargarNEXTEL
                     objListadosAD.EntSal = "Saliente"
                 Else
                     objListadosAD.Otro = Nuevo
-                    Nuevo = xHoja.Cells(Ñ, 4).Value
+                    Nuevo = xHoja.Cells(Fila, 4).Value
                     If Strings.Right(Nuevo, 2) = " ." Then Nuevo = Mid(Nuevo, 1, Len(Nuevo) - 2)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
                     If Mid(Nuevo, 1, 1) = "0" Then Nuevo = Mid(Nuevo, 2, Len(Nuevo) - 1)
@@ -193,7 +193,7 @@ Public Class CargarNEXTEL
                     objListadosAD.EntSal = "Entrante"
                 End If
 
-                Nuevo = xHoja.Cells(Ñ, 1).Value
+                Nuevo = xHoja.Cells(Fila, 1).Value
                 FechaLlamada = Mid(Nuevo, 1, 10)
                 FechaLlamada = Mid(FechaLlamada, 7, 4) & Mid(FechaLlamada, 4, 2) & Mid(FechaLlamada, 1, 2)
                 objListadosAD.Fecha = Trim(FechaLlamada)
@@ -217,7 +217,7 @@ Public Class CargarNEXTEL
             If Val(objListadosAD.Linea) > 99999 And Val(objListadosAD.Otro) > 99999 Then
                 objListadosAD.AgregarListado()
             End If
-            Nuevo = xHoja.Cells(Ñ + 1, 1).Value
+            Nuevo = xHoja.Cells(Fila + 1, 1).Value
         Loop
 Salida1:
         ' The workbook is closed unsaved and Excel quit, so no Excel process stays open after the

@@ -42,7 +42,7 @@ Public Class CrearBD
         Me.Cursor = Cursors.WaitCursor
         Dim Fe As String
         Dim c1, c2 As String
-        Dim VC As Boolean = True
+        Dim Fallo As Boolean = True
         Dim Anterior As String = Archivo
 
         Fe = Fecha.Text
@@ -61,25 +61,25 @@ Public Class CrearBD
                     ' Keeps the trailing backslash of the executable folder, where the template
                     ' must sit.
                     dbName = dbName.Substring(0, InStrRev(dbName, "\")) & "Cruzamientos.accdb"
-                    Dim VarAux1 As String = ArchivoPath & Archivo & ".accdb"
+                    Dim Destino As String = ArchivoPath & Archivo & ".accdb"
                     ' A case with the same name is not created again, and the open case stays.
-                    If IO.File.Exists(VarAux1) Then
+                    If IO.File.Exists(Destino) Then
                         Archivo = Anterior
                     Else
-                        My.Computer.FileSystem.CopyFile(dbName, VarAux1)
+                        My.Computer.FileSystem.CopyFile(dbName, Destino)
                         objListadosAD.CrearBD(Archivo)
                         d_Año = Año.Text
                         d_Causa = Causa.Text
                         d_Linea = Linea.Text
                         d_Fecha = Fecha.Text
-                        VC = False
+                        Fallo = False
                         Me.Close()
                     End If
                 End If
             End If
         End If
-        ' VC is still True when any check failed, so the cursor is restored and the error shown.
-        If VC Then
+        ' Fallo is still True when any check failed, so the cursor is restored and the error shown.
+        If Fallo Then
             Me.Cursor = Cursors.Default
             MsgBox("Error en la creación de la BD")
         End If
