@@ -130,7 +130,8 @@ L0:
 
 
     ''' <summary>
-    ''' Creates its own dbConexion, so BorrarGrafico can reach this before Inicializar has run. Linea is the third column, and IrA reads it as Item(2).
+    ''' Creates its own dbConexion, so BorrarGrafico can reach this before Inicializar has run.
+    ''' Linea is the third column, and IrA reads it as Item(2).
     ''' </summary>
     Private Sub CrearGrafico4()
 
